@@ -914,6 +914,9 @@ L1:
         InitValue(4) = My.Settings.Technician1
         InitValue(5) = My.Settings.Technician2
         InitValue(6) = My.Settings.Engineer
+        OperatePW(0, 0) = InitValue(4)
+        OperatePW(0, 1) = InitValue(5)
+        OperatePW(1, 0) = InitValue(6)
 
         ' Unset passwords become empty strings before SaveConfig copies them.
         If OperatePW(0, 0) Is Nothing Then
@@ -949,8 +952,34 @@ L1:
         Dim num3 As UInt16 = 0
         Dim len1 As UInt16 = 0
 
-        Get_Str_Name = ""
-        Exit Function
+        Dim str As String = ""
+        Dim Words As String = IIf(StrWord_flag, StrWord, StrWord560)
+        Dim Bytes As New List(Of UInt16)
+        ' The inverse of Set_Str_Name: ten words of the array named by Config_flag, low byte
+        ' first. A byte below &HFA is that character; &HFA or more and the next byte give a
+        ' position in the font; a zero byte ends the text.
+        For num3 = 0 To 9
+            If Config_flag = 0 Then
+                num2 = InitConfig(str_Num + num3)
+            ElseIf Config_flag = 1 Then
+                num2 = ModConfig(str_Num + num3)
+            Else
+                num2 = IndataConfig(str_Num + num3)
+            End If
+            Bytes.Add(num2 And &HFF)
+            Bytes.Add(num2 >> 8)
+        Next
+        For len1 = 0 To Bytes.Count - 1
+            If Bytes(len1) = 0 Then Exit For
+            If Bytes(len1) >= &HFA And len1 < Bytes.Count - 1 Then
+                num2 = ((Bytes(len1) - &HFA) << 8) + Bytes(len1 + 1)
+                If num2 < Len(Words) Then str = str & Mid(Words, num2 + 1, 1)
+                len1 = len1 + 1
+            Else
+                str = str & ChrW(Bytes(len1))
+            End If
+        Next
+        Return Trim(str)
 
     End Function
     '----------------------------------------------------------------------------'
