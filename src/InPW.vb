@@ -19,7 +19,9 @@ Public Class InPW
         Controls.AddRange(New Control() {Label1, TextBox1, Button1, Button2})
     End Sub
 
-    Private Sub InPW_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    ' The default instance is shown again for each request: it starts empty each time.
+    Private Sub InPW_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.VisibleChanged
+        If Not Visible Then Exit Sub
         Dim Chinese As Boolean = CDbl(InitValue(1)) = 0
         Text = IIf(Chinese, "密码", "Password")
         Label1.Text = IIf(Chinese, "请输入密码：", "Enter the password:")

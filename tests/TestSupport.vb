@@ -7,6 +7,7 @@
 Public Module Ui
     Private Invoker As Control
     Private Started As Boolean
+    Public TimerRanAtStart As Boolean
 
     Public Sub Run(ByVal action As System.Action)
         If Invoker Is Nothing Then
@@ -40,8 +41,11 @@ Public Module Ui
     Public Function Program() As FrmMain
         If Not Started Then
             Started = True
+            ' Each run starts from the default settings, as a new user does.
+            Global.LORLEVO.My.Settings.Reset()
             Global.LORLEVO.My.MyProject.Forms.FrmMain.Show()
             Application.DoEvents()
+            TimerRanAtStart = Global.LORLEVO.My.MyProject.Forms.FrmMain.TmrMain.Enabled
         End If
         Global.LORLEVO.My.MyProject.Forms.FrmMain.TmrMain.Enabled = False
         Return Global.LORLEVO.My.MyProject.Forms.FrmMain
