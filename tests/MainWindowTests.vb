@@ -118,6 +118,9 @@ Public Class MainWindowTests
     Public Sub NamesRoundTripThroughTheFont()
         Dim Font As String = StrWord
         Dim Font560 As String = StrWord560
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        ' Asc tells a Chinese character from ASCII by the ANSI code page of a Chinese system.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("zh-CN")
         Try
             StrWord = "传感器油压"
             ReDim IndataConfig(892)
@@ -136,6 +139,7 @@ Public Class MainWindowTests
         Finally
             StrWord = Font
             StrWord560 = Font560
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
         End Try
     End Sub
 
