@@ -1009,7 +1009,7 @@ L1:
                     Hi_Bit = InStr(StrWord, str1, CompareMethod.Text)
                     If (Hi_Bit = 0) Then
                         Hi_Bit = 32
-                        num6 = 32
+                        num6 = &H1FF
                     Else
                         Hi_Bit = Hi_Bit - 1
                         num6 = (Hi_Bit And &HFF)
@@ -1100,7 +1100,7 @@ L1:
                 Continue For
             End If
 
-            If (Asc(str) < 0 Or Asc(str) > 128) Then
+            If (Asc(str) < 0 Or Asc(str) >= 128) Then
                 If InStr(StrWord, str, CompareMethod.Text) = 0 Then
                     Error_str = Error_str & str
                 Else
