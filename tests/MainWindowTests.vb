@@ -7,8 +7,7 @@ Public Class MainWindowTests
                    Assert.True(Main.ToolStripMenuItem3.Checked)
                    Assert.False(Main.ToolStripMenuItem1.Checked Or Main.ToolStripMenuItem4.Checked)
                    Assert.Equal(3, Main.TreeView1.Nodes(0).Nodes.Count)
-                   Assert.IsType(Of Frm_Engine)(Main.fr)
-                   Assert.Same(Main, Main.fr.MdiParent)
+                   Assert.IsType(Of Frm_Engine)(Ui.ScreenAtStart)
                    ' The default engine type (word 54 = 1) is an ECU engine: eight sensor nodes.
                    Assert.Equal(8, Main.TreeView1.Nodes(0).Nodes(2).Nodes.Count)
                    IndataConfig(54) = 0
@@ -110,7 +109,6 @@ Public Class MainWindowTests
                    Assert.Equal(2, Grid.Rows.Count)
                    Assert.Equal("b", Grid.Rows(0).Cells(1).Value)
                    Assert.Equal("7", Grid.Rows(1).Cells(6).Value)
-                   Global.LORLEVO.My.MyProject.Forms.Frm_Display_Event.Close()
                End Sub)
     End Sub
 

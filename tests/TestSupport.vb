@@ -8,6 +8,7 @@ Public Module Ui
     Private Invoker As Control
     Private Started As Boolean
     Public TimerRanAtStart As Boolean
+    Public ScreenAtStart As Form
 
     Public Sub Run(ByVal action As System.Action)
         If Invoker Is Nothing Then
@@ -46,6 +47,7 @@ Public Module Ui
             Global.LORLEVO.My.MyProject.Forms.FrmMain.Show()
             Application.DoEvents()
             TimerRanAtStart = Global.LORLEVO.My.MyProject.Forms.FrmMain.TmrMain.Enabled
+            ScreenAtStart = Global.LORLEVO.My.MyProject.Forms.FrmMain.fr
         End If
         Global.LORLEVO.My.MyProject.Forms.FrmMain.TmrMain.Enabled = False
         Return Global.LORLEVO.My.MyProject.Forms.FrmMain
