@@ -6,20 +6,6 @@ Public Class ModuleLinkTests
     ' Every request frame the stand-in got, in order.
     Private Requests As New List(Of Byte())
 
-    ' Disposes the open forms before the domain unloads: Mono's finalizers of painted controls
-    ' would fail then, and the runner exit with 1.
-    Shared Sub New()
-        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Ui.Run(AddressOf DisposeForms)
-    End Sub
-
-    Private Shared Sub DisposeForms()
-        Dim Open As New List(Of Form)
-        For Each f As Form In Application.OpenForms
-            Open.Add(f)
-        Next
-        Open.ForEach(Sub(f) f.Dispose())
-    End Sub
-
     Private Function Logged(ByVal Request() As Byte) As Byte()
         Requests.Add(Request)
         Return ModuleStandIn.Answer(Request)

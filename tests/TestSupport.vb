@@ -23,6 +23,10 @@ Public Module Ui
             t.SetApartmentState(Threading.ApartmentState.STA)
             t.Start()
             Ready.WaitOne()
+            ' Mono's finalizers of painted controls fail once the display is gone, and the runner
+            ' then exits with an error: the open forms are disposed before the process ends.
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Run(AddressOf DisposeForms)
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Run(AddressOf DisposeForms)
         End If
         Dim Failure As Exception = Nothing
         Invoker.Invoke(Sub()
@@ -83,6 +87,14 @@ Public Module Ui
         End Try
         Return Seen
     End Function
+
+    Private Sub DisposeForms()
+        Dim Open As New List(Of Form)
+        For Each f As Form In Application.OpenForms
+            Open.Add(f)
+        Next
+        Open.ForEach(Sub(f) f.Dispose())
+    End Sub
 
     Private Function DialogText(ByVal f As Control) As String
         Dim s As String = f.Text
