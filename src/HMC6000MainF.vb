@@ -620,10 +620,12 @@ Module HMC6000MainF
                             FrmMain.Button1.Visible = False
                             FrmMain.TreeLanguage()
                         End If
-                        ComCmd.RModeConfig = False
                     Else
                         MsgBox(Info(ParaSet.info_Text.写入数据失败), MsgBoxStyle.Information, Info(ParaSet.info_Text.提示))
                     End If
+                    ' Cleared after a failed or cancelled write too, or later polls would read
+                    ' the &H1300 block at its configuration offset.
+                    ComCmd.RModeConfig = False
                 Else
                     MsgBox(Info(ParaSet.info_Text.密码错误或无权操作), MsgBoxStyle.Information, Info(ParaSet.info_Text.提示))
                     FrmMain.ToolStripProgressBar1.Visible = False

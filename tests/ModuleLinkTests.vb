@@ -236,6 +236,9 @@ Public Class ModuleLinkTests
                 Assert.Equal({"1100=150"}, Writes())
                 Assert.Equal(4, CInt(ModuleStandIn.Registers(&H1102)))
                 Assert.Equal(1, CInt(CancelFlag))
+                ' The next poll reads the sensor block into CGQData from its start.
+                Tick()
+                Assert.Equal(ModuleStandIn.Registers(&H1300), CGQData(0))
             End Sub)
     End Sub
 
