@@ -88,7 +88,7 @@ Partial Class FrmMain
         Me.ToolStripLabel4.Visible = False
         Me.ToolStripTextBox4.Name = "ToolStripTextBox4"
         Me.ToolStripTextBox4.ReadOnly = True
-        Me.ToolStripTextBox4.Size = New System.Drawing.Size(140, 25)
+        Me.ToolStripTextBox4.Size = New System.Drawing.Size(180, 25)
         Me.ToolStripTextBox4.Visible = False
         '
         'StatusStrip1
