@@ -88,6 +88,7 @@ Partial Class FrmMain
         Me.ToolStripLabel4.Visible = False
         Me.ToolStripTextBox4.Name = "ToolStripTextBox4"
         Me.ToolStripTextBox4.ReadOnly = True
+        Me.ToolStripTextBox4.TextBox.MinimumSize = New System.Drawing.Size(180, 0)
         Me.ToolStripTextBox4.Size = New System.Drawing.Size(180, 25)
         Me.ToolStripTextBox4.Visible = False
         '
