@@ -7,6 +7,8 @@ Public Class FrmMain
 
     Private Sub FrmMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Works()
+        ' The first ticks open the link (case 1) and read the version and configuration (case 2).
+        Com_Err = False
         TreeView1.Nodes.Clear()
         With TreeView1.Nodes.Add("Config", "")
             .Nodes.Add("Engine", "").Tag = &H101000

@@ -80,10 +80,10 @@ Public Class ModuleLinkTests
         Assert.Empty(Ui.WithDialogs(Sub() node.TreeView.SelectedNode = node))
     End Sub
 
-    ' Connects as the program does: OpenCom (called by ReadModConfig) clears Com_Err, then
-    ' case 1 opens, case 2 reads the configuration, case 3 polls.
+    ' Connects as the program does from its start, with no OpenCom call of its own: case 1 opens,
+    ' case 2 reads the version and the configuration, case 3 polls.
     Private Sub Link()
-        Assert.True(OpenCom())
+        Com_Err = Ui.ComErrAtStart
         WorkNum = 0
         For Each Expected As Integer In {1, 2, 2}
             Assert.Empty(Tick())
@@ -138,6 +138,26 @@ Public Class ModuleLinkTests
                 Assert.Equal("LORLEVO", ContorlTypeStr)
                 Assert.StartsWith("LORLEVO V", f.Text)
                 Assert.Equal(2, CInt(WorkNum))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StartLinksSoTheVersionedBlocksAreReadAndWritten()
+        Run(Sub(f)
+                Poke(&H2101, 7, &H210D, 31, &H2110, 12)
+                RealTimeData(26) = 0
+                Link()
+                Assert.Equal(1009, CInt(RealTimeData(26)))
+                ReadConfiguration()
+                Assert.Equal({7, 31, 12}, New Integer() {IndataConfig(455), IndataConfig(467), IndataConfig(470)})
+                Show(f.TreeView1.Nodes(0).Nodes(1))
+                CType(f.fr, Frm_AdjustSpeed).MyControl9.CTrackValue = 25
+                OperatePower = 1
+                Requests.Clear()
+                ComCmd.WConfig = True
+                WorkNum = 5
+                Assert.True(Said(Tick(), info_Text.模块配置写入完成))
+                Assert.Equal({"2110=25"}, Writes())
             End Sub)
     End Sub
 

@@ -9,6 +9,7 @@ Public Module Ui
     Private Started As Boolean
     Public TimerRanAtStart As Boolean
     Public ScreenAtStart As Form
+    Public ComErrAtStart As Boolean
 
     Public Sub Run(ByVal action As System.Action)
         If Invoker Is Nothing Then
@@ -48,7 +49,10 @@ Public Module Ui
             Started = True
             ' Each run starts from the default settings, as a new user does.
             Global.LORLEVO.My.Settings.Reset()
+            ' The link is the USB one to the stand-in module, as the README starts the program.
+            Global.LORLEVO.My.Settings.COM = "USB"
             Global.LORLEVO.My.MyProject.Forms.FrmMain.Show()
+            ComErrAtStart = Com_Err
             Application.DoEvents()
             TimerRanAtStart = Global.LORLEVO.My.MyProject.Forms.FrmMain.TmrMain.Enabled
             ScreenAtStart = Global.LORLEVO.My.MyProject.Forms.FrmMain.fr
