@@ -232,7 +232,7 @@ L0:
             ElseIf FunNum = 6 Then
                 ByteNum = 8
                 numData = CType((ByteNum - 6), UInt16)
-                num8 = 3
+                num8 = 4
             End If
         ElseIf FunNum = 12 Then
             numData = CType((ByteNum - 4), UInt16)

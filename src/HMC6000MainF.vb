@@ -599,13 +599,13 @@ Module HMC6000MainF
                     ComCmd.RModeConfig = True
                     ' The module's current values are reread just before writing, so only
                     ' words that differ from the live module are sent.
+                    Dim WriteConfig_Flag As Boolean
                     If Not ReadModConfig() Then
                         WorkNum = 0
                     Else
                         InData.CopyTo(ModConfig, 0)
+                        WriteConfig_Flag = WriteConfig()
                     End If
-                    Dim WriteConfig_Flag As Boolean
-                    WriteConfig_Flag = WriteConfig()
                     If WriteConfig_Flag Then
                         ComCmd.RModeConfig = True
                         If Not ReadModConfig() Then
