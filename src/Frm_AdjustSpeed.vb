@@ -3,7 +3,7 @@ Public Class Frm_AdjustSpeed
     Dim sucessIndex As Integer
     Dim Start_Add As Integer = 14
 
-    Private Sub Frm_Engine_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
+    Private Sub Frm_AdjustSpeed_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
         ' 1 reads, 2 writes, and the flag is then cleared, as on the oil sensor screen.
         If ReadWriteFlag = 1 Then
             Call ReadValue()
@@ -13,11 +13,11 @@ Public Class Frm_AdjustSpeed
         ReadWriteFlag = 0
     End Sub
 
-    Private Sub Frm_Engine_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub Frm_AdjustSpeed_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Call WriteValue()
     End Sub
 
-    Private Sub Frm_Engine_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_AdjustSpeed_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Any value other than 0 shows English here.
         If InitValue(1) = 0 Then

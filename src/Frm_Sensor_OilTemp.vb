@@ -6,7 +6,7 @@ Public Class Frm_Sensor_OilTemp
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Frm_Sensor1_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
+    Private Sub Frm_Sensor_OilTemp_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
         ' ReadWriteFlag 1 reloads the controls from IndataConfig and 2 saves them. Any other value
         ' does nothing.
         If ReadWriteFlag = 1 Then
@@ -18,12 +18,12 @@ Public Class Frm_Sensor_OilTemp
         ReadWriteFlag = 0
     End Sub
 
-    Private Sub Frm_Sensor1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub Frm_Sensor_OilTemp_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' Closing always saves, so edits are kept even without a write request.
         Call WriteValue()
     End Sub
 
-    Private Sub Frm_Sensor1_FormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Sensor_OilTemp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The list items must exist before ReadValue sets SelectedIndex.
         Call InitForm()
  
