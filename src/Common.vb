@@ -104,65 +104,65 @@ L0:
         If OpenCom() = False Then Exit Function
 
 
-        If InitValue(0) = "LORLEVO" Then
+        If InitValue(0) = LORLEVO_Str Then
 
-            If ReadWriteData(ModAddr, 3, &H1000, 14) = True Then
+            If ReadWriteData(ModAddr, 3, StateAddr, 14) = True Then
                 If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 6
                 ' RealTimeData(26) picks the block lengths. Any longer read must still fit the
                 ' InData offset gaps in ReadWriteData: at most 47 for &H1100 and 16 for &H1200.
                 If RealTimeData(26) >= 1009 Then
-                    If (ReadWriteData(ModAddr, 3, &H1100, 47) = True) Then
+                    If (ReadWriteData(ModAddr, 3, EngineAddr, 47) = True) Then
                         If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 18
                     End If
                 ElseIf RealTimeData(26) >= 1008 Then
-                    If (ReadWriteData(ModAddr, 3, &H1100, 46) = True) Then
+                    If (ReadWriteData(ModAddr, 3, EngineAddr, 46) = True) Then
                         If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 18
                     End If
                 Else
-                    If (ReadWriteData(ModAddr, 3, &H1100, 43) = True) Then
+                    If (ReadWriteData(ModAddr, 3, EngineAddr, 43) = True) Then
                         If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 18
                     End If
                 End If
 
                 If RealTimeData(26) >= 1008 Then
-                    If ReadWriteData(ModAddr, 3, &H1200, 16) = True Then
+                    If ReadWriteData(ModAddr, 3, ModuleAddr, 16) = True Then
                         If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 24
                     End If
                 ElseIf RealTimeData(26) >= 1007 Then
-                    If ReadWriteData(ModAddr, 3, &H1200, 13) = True Then
+                    If ReadWriteData(ModAddr, 3, ModuleAddr, 13) = True Then
                         If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 24
                     End If
                 Else
-                    If ReadWriteData(ModAddr, 3, &H1200, 12) = True Then
+                    If ReadWriteData(ModAddr, 3, ModuleAddr, 12) = True Then
                         If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 24
                     End If
                 End If
 
-                If ReadWriteData(ModAddr, 3, &H1300, 245) = True Then
+                If ReadWriteData(ModAddr, 3, SensorAddr, 245) = True Then
                     If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 28
                 End If
                 '-----------------------------------------------------------------------'
-                If ReadWriteData(ModAddr, 3, &H1700, 60) = True Then
+                If ReadWriteData(ModAddr, 3, InputAddr, 60) = True Then
                     If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 36
                 End If
                 '-----------------------------------------------------------------------'
-                If ReadWriteData(ModAddr, 3, &H1800, 72) = True Then
+                If ReadWriteData(ModAddr, 3, OutputAddr, 72) = True Then
                     If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 42
                 End If
 
                 If RealTimeData(26) >= 1004 Then
-                    If ReadWriteData(ModAddr, 3, &H2100, 49) = True Then
+                    If ReadWriteData(ModAddr, 3, Config2100Addr, 49) = True Then
                         If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 45
                     End If
                 End If
                 '---------------------------------------------------------------'
                 If ContorlSoftVer <> 0 Then
 
-                    If ReadWriteData(ModAddr, 3, &H8000, 195) = True Then
+                    If ReadWriteData(ModAddr, 3, StringAddr, 195) = True Then
                         If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 100
                     End If
 
-                    If ReadWriteData(ModAddr, 3, &H9000, 195) = True Then
+                    If ReadWriteData(ModAddr, 3, StringAddr_US, 195) = True Then
                         If ComCmd.WConfig = False Then FrmMain.ToolStripProgressBar1.Value = 100
                     End If
 
@@ -182,77 +182,78 @@ L0:
     ''' </summary>
     Public Function ReadWriteData(ByVal Addr As Byte, ByVal FunNum As Byte, ByVal StartAddr As UInt16, ByVal DataLeng As UInt16, Optional ByVal ByteNum As UInt16 = 0) As Boolean
         Dim strdata() As Byte
-        Dim num3 As UInt16 = 0
-        Dim numData As UInt16 = 0
-        Dim num6 As UInt16
-        Dim num7 As Byte = 3
-        Dim num8 As Byte = 3
-        Dim Kl As UInt16 = 0
-        Dim Len1 As UInt16
+        Dim InDataStart As UInt16 = 0
+        Dim DataBytes As UInt16 = 0
+        Dim ChunkMax As UInt16
+        Dim Tries As Byte = 3
+        Dim DataStart As Byte = 3
+        Dim ChunkOffset As UInt16 = 0
+        Dim ChunkLen As UInt16
 
         On Error GoTo L1
         ' Com_Hold stays True for the whole exchange and is cleared at L1.
         Com_Hold = True
-3:
+NextChunk:
         ' Over USB the address byte carries a rolling counter from 1 to 255 instead of Addr, and
         ' chunks hold at most 93 registers. Serial chunks hold up to 120.
         If USB_Com Then
-            num6 = 93
+            ChunkMax = 93
             If YzCode = 255 Then YzCode = 0
             YzCode = YzCode + 1
             Addr = YzCode
         Else
-            num6 = 120
+            ChunkMax = 120
         End If
 
         ' Only function 3 reads are split. For example, 245 registers go out as 120, 120 and 5
         ' over serial, or as 93, 93 and 59 over USB.
-        If DataLeng > num6 And FunNum = 3 Then
-            Len1 = num6
+        If DataLeng > ChunkMax And FunNum = 3 Then
+            ChunkLen = ChunkMax
         Else
-            Len1 = DataLeng
+            ChunkLen = DataLeng
         End If
         '---------------------------------------------------------------------'
-4:
+Retry:
         ReadWriteData = False
         If (Com_Err = True) Then GoTo L1
         If (ByteNum = 0) Then
             ' A read reply is address, function, byte count, two bytes per register and two CRC
-            ' bytes, so 120 registers give 245 bytes. num8 is the index of the first data byte.
+            ' bytes, so 120 registers give 245 bytes. DataStart is the index of the first data
+            ' byte.
             If (FunNum = 3) Then
-                ByteNum = CType(((Len1 * 2) + 5), UInt16)
-                numData = CType((ByteNum - 5), UInt16)
-                num8 = 3
+                ByteNum = ChunkLen * 2 + 5
+                DataBytes = ByteNum - 5
+                DataStart = 3
             ElseIf (FunNum = 5) Then
                 ' Functions 5 and 6 expect a fixed 8-byte reply, from which one word is taken
-                ' starting at byte num8.
+                ' starting at byte DataStart.
                 ByteNum = 8
-                numData = CType((ByteNum - 6), UInt16)
-                num8 = 4
+                DataBytes = ByteNum - 6
+                DataStart = 4
             ElseIf FunNum = 6 Then
                 ByteNum = 8
-                numData = CType((ByteNum - 6), UInt16)
-                num8 = 4
+                DataBytes = ByteNum - 6
+                DataStart = 4
             End If
         ElseIf FunNum = 12 Then
-            numData = CType((ByteNum - 4), UInt16)
-            num8 = 2
+            DataBytes = ByteNum - 4
+            DataStart = 2
         Else
-            numData = CType((ByteNum - 5), UInt16)
-            num8 = 3
+            DataBytes = ByteNum - 5
+            DataStart = 3
         End If
 
         '---------------------------------------------------------------'
         ReDim strdata(7)
 
-        ' Request frame: address, function, start register high byte first and offset by Kl for
-        ' later chunks, register count high byte first, then the CRC.
+        ' Request frame: address, function, start register high byte first and offset by
+        ' ChunkOffset for later chunks, register count high byte first, then the CRC.
         strdata(0) = Addr
         strdata(1) = FunNum
-        strdata(2) = CType((CInt(StartAddr + Kl) >> 8), Byte)
-        strdata(3) = CType((CInt(StartAddr + Kl) And &HFF), Byte)
-        strdata(4) = CType((Len1 >> 8), Byte)
-        strdata(5) = CType((Len1 And &HFF), Byte)
+        strdata(2) = (StartAddr + ChunkOffset) >> 8
+        strdata(3) = (StartAddr + ChunkOffset) And &HFF
+        strdata(4) = ChunkLen >> 8
+        strdata(5) = ChunkLen And &HFF
 
         '-----------------------------------------------------------------------------------'
 
@@ -309,19 +310,19 @@ L0:
             Tmr_Rxd.Enabled = False
         Else
             Debug.Print("开始接收")
-            Dim reveived As Boolean = False
+            Dim received As Boolean = False
             While (Tmr_Rxd_Flag = False)
                 ' Only an exact byte count ends the wait. A reply of any other length runs to the
                 ' timeout and counts as a failed try.
                 If (COM.BytesToRead() = ByteNum) Then
-                    reveived = True
+                    received = True
                     Exit While
                 End If
 
                 '------------------------------------------------'
                 Application.DoEvents()
             End While
-            If reveived Then
+            If received Then
                 Tmr_Rxd.Enabled = False
                 COM.Read(strdata, 0, ByteNum)
                 ' Bytes arriving after the reply are dropped.
@@ -329,9 +330,9 @@ L0:
 
                 Debug.Print("接收：" & ByteArray2HexString(strdata))
             Else
-                If (num7 > 1) Then
-                    num7 = (num7 - 1)
-                    GoTo 4
+                If (Tries > 1) Then
+                    Tries = (Tries - 1)
+                    GoTo Retry
                 End If
                 GoTo L1
             End If
@@ -345,70 +346,70 @@ L0:
             Call Calc_CRC(strdata(num))
             Application.DoEvents()
         Next
-        num3 = 0
-        If ((strdata((ByteNum - 2)) = CRCL) And (strdata((ByteNum - 1)) = CRCH)) Then
+        InDataStart = 0
+        If strdata(ByteNum - 2) = CRCL And strdata(ByteNum - 1) = CRCH Then
             Debug.Print("校验通过")
             ' Config reads put each block at a fixed InData offset. Each offset is the previous
             ' one plus that block's longest read: 14 + 47 = 61, 61 + 245 = 306, and so on up to
             ' 698 + 195 = 893 words, hence index 892. The &H1200 block sits after &H1800 in this
             ' layout, not in address order. Any other read lands at InData(0) in a 398-word array.
             If ComCmd.RConfig Or ComCmd.RModeConfig Then
-                ReDim Preserve InData(892)
+                ReDim Preserve InData(HMC6000_PYMAX - 1)
                 Select Case StartAddr
 
-                    Case &H1000
-                        num3 = 0
+                    Case StateAddr
+                        InDataStart = 0
 
-                    Case &H1100
-                        num3 = 14
+                    Case EngineAddr
+                        InDataStart = HMC6000_PY1
 
-                    Case &H1300
-                        num3 = 61
+                    Case SensorAddr
+                        InDataStart = HMC6000_PY2
 
-                    Case &H1700
-                        num3 = 306
-                    Case &H1800
-                        num3 = 366
-                    Case &H1200
-                        num3 = 438
-                    Case &H2100
-                        num3 = 454
-                    Case &H8000
-                        num3 = 503
-                    Case &H9000
-                        num3 = 698
+                    Case InputAddr
+                        InDataStart = HMC6000_PY3
+                    Case OutputAddr
+                        InDataStart = HMC6000_PY4
+                    Case ModuleAddr
+                        InDataStart = HMC6000_PY5
+                    Case Config2100Addr
+                        InDataStart = HMC6000_PY6
+                    Case StringAddr
+                        InDataStart = HMC6000_PYStrStart
+                    Case StringAddr_US
+                        InDataStart = HMC6000_PYStrStart_US
                     Case Else
-                        num3 = 0
+                        InDataStart = 0
                 End Select
             Else
                 ReDim Preserve InData(397)
-                num3 = 0
+                InDataStart = 0
             End If
-            ' Each register is two bytes, high byte first, stored at num3 plus the chunk offset Kl
-            ' plus the register index.
-            For num = 0 To numData - 1 Step 2
-                InData((num3 + (num >> 1) + Kl)) = strdata((num + num8))
-                InData((num3 + (num >> 1) + Kl)) = CType(((InData((num3 + (num >> 1) + Kl)) << 8) + strdata(((num + num8) + 1))), UInt16)
+            ' Each register is two bytes, high byte first, stored at InDataStart plus the chunk
+            ' offset ChunkOffset plus the register index.
+            For num = 0 To DataBytes - 1 Step 2
+                InData(InDataStart + (num >> 1) + ChunkOffset) = strdata(num + DataStart)
+                InData(InDataStart + (num >> 1) + ChunkOffset) = (InData(InDataStart + (num >> 1) + ChunkOffset) << 8) + strdata(num + DataStart + 1)
 
             Next
             ReadWriteData = True
         End If
-        ' A failed CRC restarts the same chunk until num7, starting at 3, runs out.
+        ' A failed CRC restarts the same chunk until Tries, starting at 3, runs out.
         If Not ReadWriteData Then
             '-----------------------------------'
-            If (num7 > 1) Then
-                num7 = (num7 - 1)
-                GoTo 4
+            If (Tries > 1) Then
+                Tries = (Tries - 1)
+                GoTo Retry
             End If
         End If
         '-------------------------------'
-        If DataLeng > num6 And FunNum <> 1 And FunNum <> 5 And FunNum <> 6 Then
-            ' The remaining registers are fetched as a new chunk. Kl advances both the register
-            ' address and the InData index.
-            Kl = Kl + num6
-            DataLeng = DataLeng - num6
+        If DataLeng > ChunkMax And FunNum <> 1 And FunNum <> 5 And FunNum <> 6 Then
+            ' The remaining registers are fetched as a new chunk. ChunkOffset advances both the
+            ' register address and the InData index.
+            ChunkOffset = ChunkOffset + ChunkMax
+            DataLeng = DataLeng - ChunkMax
             ByteNum = 0
-            GoTo 3
+            GoTo NextChunk
         End If
 
 
@@ -907,7 +908,7 @@ L1:
             File.Delete(ex.Filename)
         End Try
 
-        InitValue(0) = "LORLEVO"
+        InitValue(0) = LORLEVO_Str
         InitValue(1) = My.Settings.Languange
         InitValue(2) = My.Settings.COM
         InitValue(3) = My.Settings.BaudRate
@@ -935,7 +936,7 @@ L1:
         InitValue(4) = OperatePW(0, 0)
         InitValue(5) = OperatePW(0, 1)
         InitValue(6) = OperatePW(1, 0)
-        My.Settings.ModName = "LORLEVO"
+        My.Settings.ModName = LORLEVO_Str
         My.Settings.Languange = InitValue(1)
         My.Settings.COM = InitValue(2)
         My.Settings.BaudRate = InitValue(3)
@@ -1239,8 +1240,8 @@ L1:
         ' Custom names sit in ModConfig from 503 (Chinese) and 698 (English), 15 words per entry
         ' with the name in the first 10. These match the InData offsets of the &H8000 and &H9000
         ' blocks.
-        str_C = stringFromConfig(503 + Data_Num * 15, 10, 2)
-        str_E = stringFromConfig(698 + Data_Num * 15, 10, 2)
+        str_C = stringFromConfig(HMC6000_PYStrStart + Data_Num * 15, 10, 2)
+        str_E = stringFromConfig(HMC6000_PYStrStart_US + Data_Num * 15, 10, 2)
         If CDbl(InitValue(1)) = 0 Then
             str_tmp = str_C
 
@@ -1285,9 +1286,9 @@ L1:
         Dim str_tmp As String
         Try
             If CDbl(InitValue(1)) = 0 Then
-                str_tmp = stringFromConfig(503 + Data_Num * 15, 10, 2)
+                str_tmp = stringFromConfig(HMC6000_PYStrStart + Data_Num * 15, 10, 2)
             Else
-                str_tmp = stringFromConfig(698 + Data_Num * 15, 10, 2)
+                str_tmp = stringFromConfig(HMC6000_PYStrStart_US + Data_Num * 15, 10, 2)
 
             End If
             ' Asc throws on an empty string, so an empty custom name reaches the Catch and also

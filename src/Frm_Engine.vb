@@ -8,7 +8,7 @@ Public Class Frm_Engine
     ''' <summary>
     ''' Most fields are offsets from this base. For example, Start_Add + 38 is table entry 52.
     ''' </summary>
-    Dim Start_Add As Integer = 14 ' 基地址
+    Dim Start_Add As Integer = HMC6000_PY1 ' 基地址
     Private Sub Frm_Engine_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
         '注意////////////////////////////////////////////////
         '读和写同事进行会出现串口通信冲突的情况

@@ -11,13 +11,13 @@ Module HMC6000MainF
     ''' Config arrays are sized 0 to 892 to match the index-to-register map in WriteConfig.
     ''' </summary>
     Public Sub Works()
-        ReDim IndataConfig(892)
-        ReDim ModConfig(892)
+        ReDim IndataConfig(HMC6000_PYMAX - 1)
+        ReDim ModConfig(HMC6000_PYMAX - 1)
         ReDim BitData(20)
         ReDim RealTimeData(198)
         ReDim JZSJData(37)
-        ReDim GetName(892)
-        ReDim InitConfig(892)
+        ReDim GetName(HMC6000_PYMAX - 1)
+        ReDim InitConfig(HMC6000_PYMAX - 1)
         ReDim JZAddrBuf(0)
         ' Saved settings must load first, because InitValue(3) supplies the baud rate below.
         ReadInitValue() '读取上一次配置
@@ -68,7 +68,7 @@ Module HMC6000MainF
                 Config_string_define(i) = Str_sd(Config_string_define(i), False)
                 ' Name i is stored at 503 + 15i, e.g. name 2 at 533. Only names 0 to 11 are
                 ' written back.
-                Set_Str_Name(503 + 15 * i, Config_string_define(i), 2)
+                Set_Str_Name(HMC6000_PYStrStart + 15 * i, Config_string_define(i), 2)
             Next
         Else
             For i = 0 To 11
@@ -81,8 +81,8 @@ Module HMC6000MainF
                 ' The Chinese name block starts at 503 and the English block at 698. Only the
                 ' entry for the active language is updated above, but both blocks are
                 ' rewritten.
-                Set_Str_Name(503 + 15 * i, Config_string_define_CN(i), 2)
-                Set_Str_Name(698 + 15 * i, Config_string_define_US(i), 2)
+                Set_Str_Name(HMC6000_PYStrStart + 15 * i, Config_string_define_CN(i), 2)
+                Set_Str_Name(HMC6000_PYStrStart_US + 15 * i, Config_string_define_US(i), 2)
             Next
         End If
     End Sub
@@ -96,29 +96,29 @@ Module HMC6000MainF
             If Config_flag = 1 Then
                 For i = 0 To 13
                     ' With version 0, fourteen names are read from the single block at 503.
-                    Config_string_define_dis(i) = Get_Str_Name(503 + 15 * i, Config_flag, True)
+                    Config_string_define_dis(i) = Get_Str_Name(HMC6000_PYStrStart + 15 * i, Config_flag, True)
                 Next
             ElseIf Config_flag = 2 Then
                 For i = 0 To 13
-                    Config_string_define(i) = Get_Str_Name(503 + 15 * i, Config_flag, True)
+                    Config_string_define(i) = Get_Str_Name(HMC6000_PYStrStart + 15 * i, Config_flag, True)
 
                     If CDbl(InitValue(1)) = 0.0 Then
-                        Config_string_define_CN(i) = Get_Str_Name(503 + 15 * i, Config_flag, True)
+                        Config_string_define_CN(i) = Get_Str_Name(HMC6000_PYStrStart + 15 * i, Config_flag, True)
                     Else
-                        Config_string_define_US(i) = Get_Str_Name(503 + 15 * i, Config_flag, True)
+                        Config_string_define_US(i) = Get_Str_Name(HMC6000_PYStrStart + 15 * i, Config_flag, True)
                     End If
                 Next
             Else
                 For i = 0 To 13
-                    Config_string_define(i) = Get_Str_Name(503 + 15 * i, Config_flag, True)
+                    Config_string_define(i) = Get_Str_Name(HMC6000_PYStrStart + 15 * i, Config_flag, True)
                     Config_string_define_dis(i) = Config_string_define(i)
                 Next
             End If
         Else
             If Config_flag = 1 Then
                 For i = 0 To 12
-                    Config_string_define_CN_dis(i) = Get_Str_Name(503 + 15 * i, Config_flag, True)
-                    Config_string_define_US_dis(i) = Get_Str_Name(698 + 15 * i, Config_flag, True)
+                    Config_string_define_CN_dis(i) = Get_Str_Name(HMC6000_PYStrStart + 15 * i, Config_flag, True)
+                    Config_string_define_US_dis(i) = Get_Str_Name(HMC6000_PYStrStart_US + 15 * i, Config_flag, True)
                     If CDbl(InitValue(1)) = 0 Then
                         Config_string_define_dis(i) = Config_string_define_CN_dis(i)
                     Else
@@ -128,8 +128,8 @@ Module HMC6000MainF
                 Next
             ElseIf Config_flag = 2 Then
                 For i = 0 To 12
-                    Config_string_define_CN(i) = Get_Str_Name(503 + 15 * i, Config_flag, True)
-                    Config_string_define_US(i) = Get_Str_Name(698 + 15 * i, Config_flag, True)
+                    Config_string_define_CN(i) = Get_Str_Name(HMC6000_PYStrStart + 15 * i, Config_flag, True)
+                    Config_string_define_US(i) = Get_Str_Name(HMC6000_PYStrStart_US + 15 * i, Config_flag, True)
                     If CDbl(InitValue(1)) = 0 Then
                         Config_string_define(i) = Config_string_define_CN(i)
                     Else
@@ -138,8 +138,8 @@ Module HMC6000MainF
                 Next
             Else
                 For i = 0 To 12
-                    Config_string_define_CN(i) = Get_Str_Name(503 + 15 * i, Config_flag, True)
-                    Config_string_define_US(i) = Get_Str_Name(698 + 15 * i, Config_flag, True)
+                    Config_string_define_CN(i) = Get_Str_Name(HMC6000_PYStrStart + 15 * i, Config_flag, True)
+                    Config_string_define_US(i) = Get_Str_Name(HMC6000_PYStrStart_US + 15 * i, Config_flag, True)
                     If CDbl(InitValue(1)) = 0 Then
                         Config_string_define_dis(i) = Config_string_define_CN(i)
                         Config_string_define(i) = Config_string_define_CN(i)
@@ -194,56 +194,56 @@ Module HMC6000MainF
         ' Index i maps to one module register, and a word is sent only when the edited value
         ' in IndataConfig differs from what the module last reported in ModConfig. Both arrays
         ' must therefore hold 893 entries, matching the ReDim in Works.
-        For i = 0 To 892
+        For i = 0 To HMC6000_PYMAX - 1
             If ModConfig(i) <> IndataConfig(i) And CancelFlag <> 0 Then
                 ' Worked mapping: i = 20 goes to &H1106, i = 438 to &H1200, i = 503 to &H8000
                 ' and i = 698 to &H9000.
-                If i < 14 Then
-                    Addr = &H1000 + i
-                ElseIf i < 61 Then
-                    Addr = &H1100 + i - 14
+                If i < HMC6000_PY1 Then
+                    Addr = StateAddr + i
+                ElseIf i < HMC6000_PY2 Then
+                    Addr = EngineAddr + i - HMC6000_PY1
                     ' RealTimeData(26) holds the firmware version read in Case 2. Words that
                     ' older firmware lacks are skipped rather than written, e.g. indices 57
                     ' and up are skipped below version 1008.
                     If RealTimeData(26) < 1008 And i >= 57 Then ContinueCon = True
                     If RealTimeData(26) < 1009 And i >= 60 Then ContinueCon = True
-                ElseIf i < 306 Then
-                    Addr = &H1300 + i - 61
-                ElseIf i < 366 Then
-                    Addr = &H1700 + i - 306
-                ElseIf i < 438 Then
-                    Addr = &H1800 + i - 366
-                ElseIf i < 454 Then
-                    Addr = &H1200 + i - 438
+                ElseIf i < HMC6000_PY3 Then
+                    Addr = SensorAddr + i - HMC6000_PY2
+                ElseIf i < HMC6000_PY4 Then
+                    Addr = InputAddr + i - HMC6000_PY3
+                ElseIf i < HMC6000_PY5 Then
+                    Addr = OutputAddr + i - HMC6000_PY4
+                ElseIf i < HMC6000_PY6 Then
+                    Addr = ModuleAddr + i - HMC6000_PY5
                     If RealTimeData(26) < 1007 And i >= 450 Then ContinueCon = True
                     If RealTimeData(26) < 1008 And i >= 451 Then ContinueCon = True
-                ElseIf i < 503 Then
-                    Addr = &H2100 + i - 454
+                ElseIf i < HMC6000_PYStrStart Then
+                    Addr = Config2100Addr + i - HMC6000_PY6
                     If RealTimeData(26) < 1004 Then ContinueCon = True
-                ElseIf i < 698 Then
+                ElseIf i < HMC6000_PYStrStart_US Then
 
                     ' Each name occupies a 15-word slot, so this yields the slot number, e.g.
                     ' i = 533 gives slot 2. When the slot is not marked writable, i jumps to
                     ' the slot's last index so Next resumes at the first word of the following
                     ' slot, e.g. slot 12 sets i = 697 and the loop continues at 698.
-                    Addr = (i - 503) \ 15
+                    Addr = (i - HMC6000_PYStrStart) \ 15
                     If Config_string_addr(Addr) <> &H1 Then
                         ContinueCon = True
-                        i = 503 + (Addr + 1) * 15 - 1
+                        i = HMC6000_PYStrStart + (Addr + 1) * 15 - 1
                     End If
-                    Addr = &H8000 + i - 503
-                ElseIf i < 893 Then
+                    Addr = StringAddr + i - HMC6000_PYStrStart
+                ElseIf i < HMC6000_PYMAX Then
                     ' With version 0 there is no English name block, so the loop ends here.
                     If ContorlSoftVer = 0 Then
                         ContinueCon = True
-                        i = 892
+                        i = HMC6000_PYMAX - 1
                     Else
-                        Addr = (i - 698) \ 15
+                        Addr = (i - HMC6000_PYStrStart_US) \ 15
                         If Config_string_addr(Addr) <> &H1 Then
                             ContinueCon = True
-                            i = 698 + (Addr + 1) * 15 - 1
+                            i = HMC6000_PYStrStart_US + (Addr + 1) * 15 - 1
                         End If
-                        Addr = &H9000 + i - 698
+                        Addr = StringAddr_US + i - HMC6000_PYStrStart_US
                     End If
                 Else
                     ContinueCon = True
@@ -331,7 +331,7 @@ Module HMC6000MainF
                 ' Reaching &H1000 marks the module as a later-firmware unit, which has both
                 ' language name blocks.
                 ContorlSoftVer = 1
-                If Not ReadWriteData(ModAddr, 3, &H1000, 1, 0) Then
+                If Not ReadWriteData(ModAddr, 3, StateAddr, 1, 0) Then
                     WorkNum = 0
                     Exit Sub
                 End If
@@ -380,8 +380,8 @@ Module HMC6000MainF
                     RealTimeData(25) = InData(0)
                     ' A model code other than 4310 leaves the title showing the "checking"
                     ' text.
-                    If RealTimeData(25) = 4310 Then
-                        ContorlTypeStr = "LORLEVO"
+                    If RealTimeData(25) = LORLEVO_US Then
+                        ContorlTypeStr = LORLEVO_Str
                     Else
 
                         ContorlTypeStr = IIf(CDbl(InitValue(1)) = 0.0, "型号检测中", "Type is checking ")
@@ -393,7 +393,7 @@ Module HMC6000MainF
                 ' The &HF5 (245) words at &H1300 are the same registers that config indices 61
                 ' to 305 map to in WriteConfig. A failure here is ignored, and CGQData keeps
                 ' its previous values.
-                If ReadWriteData(ModAddr, 3, &H1300, &HF5, 0) Then
+                If ReadWriteData(ModAddr, 3, SensorAddr, &HF5, 0) Then
                     For i = 0 To CGQData.Length - 1
                         CGQData(i) = InData(i)
                     Next
@@ -403,7 +403,7 @@ Module HMC6000MainF
                     Case &H110000, &H111000, &H112000, &H113000
 
                         If ContorlType = 6000 Then
-                            If Not ReadWriteData(ModAddr, 3, &H10, 89, 0) Then
+                            If Not ReadWriteData(ModAddr, 3, JianKong_HMC6000Addr, 89, 0) Then
                                 WorkNum = 0
                             Else
                                 For i = 0 To 88
@@ -417,36 +417,36 @@ Module HMC6000MainF
                         End If
 
                     Case &H114000
-                        If Not ReadWriteData(ModAddr, 3, &H200, 18, 0) Then
+                        If Not ReadWriteData(ModAddr, 3, JianKong_RPU560Addr, 18, 0) Then
                             WorkNum = 0
                         Else
                             For i = 0 To 17
                                 ' RealTimeData is laid out as 0..88 from &H10, 89..106 from
                                 ' &H200 and 107..198 from &H7800, which fills the 199 entries
                                 ' sized in Works.
-                                RealTimeData(89 + i) = InData(i)
+                                RealTimeData(RealData_PY1 + i) = InData(i)
                             Next
                         End If
 
 
                     Case &H115000
-                        If Not ReadWriteData(ModAddr, 3, &H7800, 92, 0) Then
+                        If Not ReadWriteData(ModAddr, 3, JianKong_HMP300_Addr, 92, 0) Then
                             WorkNum = 0
                         Else
                             For i = 0 To 91
-                                RealTimeData(107 + i) = InData(i)
+                                RealTimeData(RealData_PY2 + i) = InData(i)
                             Next
                         End If
 
 
                     Case &H116000
-                        If Not ReadWriteData(ModAddr, 3, &H7800, 92, 0) Then
+                        If Not ReadWriteData(ModAddr, 3, JianKong_HMP300_Addr, 92, 0) Then
                             WorkNum = 0
                         Else
                             For i = 0 To 91
-                                RealTimeData(107 + i) = InData(i)
+                                RealTimeData(RealData_PY2 + i) = InData(i)
                             Next
-                            If Not ReadWriteData(ModAddr, 3, &H10, 89, 0) Then
+                            If Not ReadWriteData(ModAddr, 3, JianKong_HMC6000Addr, 89, 0) Then
                                 WorkNum = 0
                             Else
                                 For i = 0 To 88
@@ -458,14 +458,14 @@ Module HMC6000MainF
                     Case &H121000
 
                         If ContorlType = 6000 Then
-                            If Not ReadWriteData(ModAddr, 3, &H10, 89, 0) Then
+                            If Not ReadWriteData(ModAddr, 3, JianKong_HMC6000Addr, 89, 0) Then
                                 WorkNum = 0
                             Else
                                 For i = 0 To 88
                                     RealTimeData(i) = InData(i)
                                 Next
 
-                                If Not ReadWriteData(ModAddr, 3, &H1900, 38, 0) Then
+                                If Not ReadWriteData(ModAddr, 3, CompanyJZAddr, 38, 0) Then
                                     WorkNum = 0
                                 Else
                                     For i = 0 To 37
@@ -482,7 +482,7 @@ Module HMC6000MainF
                         If ContorlType = 6000 Then
 
 
-                            If Not ReadWriteData(ModAddr, 3, &H10, 89, 0) Then
+                            If Not ReadWriteData(ModAddr, 3, JianKong_HMC6000Addr, 89, 0) Then
                                 WorkNum = 0
                             Else
                                 For i = 0 To 88
@@ -550,10 +550,10 @@ Module HMC6000MainF
 
                         ' A model code of 4310 or 0 records the module as LORLEVO. Any other
                         ' code leaves InitValue(0) unchanged.
-                        If RealTimeData(25) = 4310 Then
-                            InitValue(0) = "LORLEVO"
+                        If RealTimeData(25) = LORLEVO_US Then
+                            InitValue(0) = LORLEVO_Str
                         ElseIf RealTimeData(25) = &H0 Then
-                            InitValue(0) = "LORLEVO"
+                            InitValue(0) = LORLEVO_Str
                         End If
 
                         FrmMain.ToolStripTextBox4.Text = IIf(CDbl(InitValue(1)) = 1.0, "LORLEVOModule", "LORLEVO模块")
@@ -667,9 +667,9 @@ Module HMC6000MainF
                 If (OperatePower = 1 Or OperatePower = 2 Or OperatePower = 3 Or OperatePower = 4 Or OperatePower = 5) And ComCmd.ReadAlarmOrEventLog Then
                     ' These are the two counters that ReadAlarmlog reads from &H6000. Both are
                     ' zeroed, and the grid is cleared only when both writes succeed.
-                    If Not ReadWriteData(0, 6, &H6000, 0, 0) Then
+                    If Not ReadWriteData(0, 6, AlarmLogAddr, 0, 0) Then
                         MsgBox(Info(ParaSet.info_Text.清除记录失败))
-                    ElseIf Not ReadWriteData(0, 6, &H6001, 0, 0) Then
+                    ElseIf Not ReadWriteData(0, 6, AlarmLogAddr + 1, 0, 0) Then
                         MsgBox(Info(ParaSet.info_Text.清除记录失败))
                     Else
                         Frm_Display_Event.DataGridView1.Rows.Clear()
@@ -791,7 +791,7 @@ Module HMC6000MainF
         ReadAlarmlog = False
         ' Word 0 is the number of stored records. Word 1 is used as the split point when the
         ' log has wrapped.
-        If ReadWriteData(ModAddr, 3, &H6000, 2, 0) = False Then
+        If ReadWriteData(ModAddr, 3, AlarmLogAddr, 2, 0) = False Then
             Exit Function
         End If
         FrmMain.ToolStripProgressBar1.Value = 2
@@ -815,7 +815,7 @@ Module HMC6000MainF
                 ' Record k starts at &H6000 + 8k - 6, e.g. k = 1 is at &H6002 and k = 3 at
                 ' &H6012. Counting i upward reads k downward, so the newest record is listed
                 ' first.
-                If ReadWriteData(ModAddr, 3, &H6000 + 8 * (AlarmLogNum - i + 1) - 6, 8, 0) = False Then
+                If ReadWriteData(ModAddr, 3, AlarmLogAddr + 8 * (AlarmLogNum - i + 1) - 6, 8, 0) = False Then
                     Exit Function
                 End If
                 ' The percentage is integer-divided, e.g. record 50 of 200 shows 25.
@@ -873,7 +873,7 @@ Module HMC6000MainF
             Next
         ElseIf alarmlognum2 = 0 Then
             For i = 1 To AlarmLogNum
-                If ReadWriteData(ModAddr, 3, &H6000 + 8 * (AlarmLogNum - i + 1) - 6, 8, 0) = False Then
+                If ReadWriteData(ModAddr, 3, AlarmLogAddr + 8 * (AlarmLogNum - i + 1) - 6, 8, 0) = False Then
                     Exit Function
                 End If
                 NumSum = i * 100 \ AlarmLogNum
@@ -925,7 +925,7 @@ Module HMC6000MainF
             ' record down to split + 1. For example, 200 records with split 5 read 5, 4, 3, 2,
             ' 1, then 200 down to 6.
             For i = 1 To alarmlognum2
-                If ReadWriteData(ModAddr, 3, &H6000 + 8 * (alarmlognum2 - i + 1) - 6, 8, 0) = False Then
+                If ReadWriteData(ModAddr, 3, AlarmLogAddr + 8 * (alarmlognum2 - i + 1) - 6, 8, 0) = False Then
                     Exit Function
                 End If
                 NumSum = i * 100 \ AlarmLogNum
@@ -976,7 +976,7 @@ Module HMC6000MainF
             For i = num1 To AlarmLogNum
                 ' For i = split + 1 this gives k = AlarmLogNum, and for i = AlarmLogNum it
                 ' gives k = split + 1.
-                If ReadWriteData(ModAddr, 3, &H6000 + 8 * (AlarmLogNum - i + alarmlognum2 + 1) - 6, 8, 0) = False Then
+                If ReadWriteData(ModAddr, 3, AlarmLogAddr + 8 * (AlarmLogNum - i + alarmlognum2 + 1) - 6, 8, 0) = False Then
                     Exit Function
                 End If
                 NumSum = i * 100 \ AlarmLogNum

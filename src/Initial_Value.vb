@@ -793,7 +793,7 @@ Module Initial_Value
         Dim i As Integer = 0
         ' This gives 893 slots, 0 to 892. ReDim resets every entry first, so any value not written
         ' below keeps the element type's default.
-        ReDim InitConfig(892)
+        ReDim InitConfig(HMC6000_PYMAX - 1)
         i = 0
         InitConfig(i * 1 + 0) = 1
         InitConfig(i * 1 + 1) = 1
@@ -1114,7 +1114,7 @@ Module Initial_Value
 
         ' This clears 503 to 697, the Chinese label area. The English area from 698 to 892 relies
         ' on the ReDim above for its starting value.
-        i = 503
+        i = HMC6000_PYStrStart
         For I1 As Integer = 0 To 194
             InitConfig(i + I1) = 0
         Next
