@@ -454,7 +454,7 @@ L1:
     ''' </summary>
     Public Sub Calc_CRC(ByVal Va As Byte)
         Dim num As Integer
-        CRCL = CType((CRCL Xor Va), Byte)
+        CRCL = CRCL Xor Va
         For num = 0 To 7
             If ((CRCL And 1) = 1) Then
                 Call ShiftR(CRCH, CRCL)
@@ -506,7 +506,7 @@ L1:
         ' Sets or clears bit b of a; only the low 4 bits of b count.
         mm = CType(1, UInt16) << (b And &HF)
 
-        BitSet = IIf(Checked, a Or mm, a And CType(Not mm, UInt16))
+        BitSet = IIf(Checked, a Or mm, a And Not mm)
 
     End Function
     '-------------------------------------------------------------------------'
@@ -619,44 +619,43 @@ L1:
         BitDataN = IIf((((D >> (d1 And &HF)) And 1) = 1), True, False)
     End Function
     '------------------------------------------------------------------'
-    Public Function AlarmLogName(ByVal num As Byte, ByVal Num1 As Byte) As String
-        Dim index As Byte
+    Public Function AlarmLogName(ByVal LogType As Byte, ByVal Code As Byte) As String
         Dim Name As String
-        ' Type 1 names come from GetActionName(Num1 + 16). For type 4, Num1 of 112 and up indexes
-        ' Warn1 and 96–111 indexes Trip1, both from 0. Below 64 it maps to action Num1 + 64, and
+        ' Type 1 names come from GetActionName(Code + 16). For type 4, a Code of 112 and up indexes
+        ' Warn1 and 96–111 indexes Trip1, both from 0. Below 64 it maps to action Code + 64, and
         ' 64–95 to actions from 208 on. Other types, or any exception such as an index past a
         ' table, give " ".
         Try
             Name = ""
-            Select Case num
+            Select Case LogType
 
                 Case 1
-                    Name = GetActionName(Num1 + &H10)
+                    Name = GetActionName(Code + &H10)
 
 
                 Case 4
-                    If Num1 >= (3 << 5) + 16 Then
+                    If Code >= 112 Then
                         If CDbl(InitValue(1)) = 0 Then
-                            Name = Warn1_C(Num1 - (3 << 5) - 16)
+                            Name = Warn1_C(Code - 112)
                         Else
-                            Name = Warn1_E(Num1 - (3 << 5) - 16)
+                            Name = Warn1_E(Code - 112)
 
                         End If
 
 
-                    ElseIf Num1 >= 3 << 5 Then
+                    ElseIf Code >= 96 Then
 
                         If CDbl(InitValue(1)) = 0 Then
-                            Name = Trip1_C(Num1 - (3 << 5))
+                            Name = Trip1_C(Code - 96)
                         Else
-                            Name = Trip1_E(Num1 - (3 << 5))
+                            Name = Trip1_E(Code - 96)
 
                         End If
                     Else
-                        If Num1 < 64 Then
-                            Name = GetActionName(Num1 + 64)
+                        If Code < 64 Then
+                            Name = GetActionName(Code + 64)
                         Else
-                            Name = GetActionName((Num1 - 64) + 208)
+                            Name = GetActionName((Code - 64) + 208)
                         End If
                     End If
 
@@ -671,18 +670,17 @@ L1:
 
     End Function
     '------------------------------------------------------------------'
-    Public Function EventLogName(ByVal num As Byte, ByVal Num1 As Byte) As String
-        Dim index As Byte
+    Public Function EventLogName(ByVal LogType As Byte, ByVal Code As Byte) As String
         Dim Name As String
         Name = ""
 
         ' Only type 0 has names, for codes 0–11, in Chinese when InitValue(1) is 0 or English when
         ' it is 1. Other codes or language values give "", and other types give " ".
-        Select Case num
+        Select Case LogType
 
             Case 0
                 If CDbl(InitValue(1)) = 0 Then
-                    Select Case Num1
+                    Select Case Code
                         Case 0
                             Name = "半自动开机"
                         Case 1
@@ -711,7 +709,7 @@ L1:
                     End Select
 
                 ElseIf CDbl(InitValue(1)) = 1 Then
-                    Select Case Num1
+                    Select Case Code
                         Case 0
                             Name = "Semi Auto Start"
                         Case 1
@@ -746,62 +744,60 @@ L1:
         Return Name
     End Function
     '-------------------------------------------------------------------------------'
-    Public Function AlarmLogData(ByVal num As UInt16, ByVal Num1 As UInt16) As String
+    Public Function AlarmLogData(ByVal TypeCode As UInt16, ByVal Value As UInt16) As String
 
         ' Codes whose low byte is 28–29, 32–37 or 41–44 carry no value and show "---". Otherwise
-        ' Num1's bytes are swapped, so &H3412 shows 4660.
-        If (num Mod 256) >= 41 And (num Mod 256) <= 44 Then
+        ' Value's bytes are swapped, so &H3412 shows 4660.
+        If (TypeCode Mod 256) >= 41 And (TypeCode Mod 256) <= 44 Then
             Return "---"
 
-        ElseIf (num Mod 256) >= 32 And (num Mod 256) <= 37 Then
+        ElseIf (TypeCode Mod 256) >= 32 And (TypeCode Mod 256) <= 37 Then
             Return "---"
 
-        ElseIf (num Mod 256) >= 28 And (num Mod 256) <= 29 Then
+        ElseIf (TypeCode Mod 256) >= 28 And (TypeCode Mod 256) <= 29 Then
             Return "---"
         Else
-            Return CStr((Num1 Mod 256) * 256 + (Num1 >> 8))
+            Return CStr((Value Mod 256) * 256 + (Value >> 8))
         End If
     End Function
     '-------------------------------------------------------'
     Public Sub ReadWords()
         Dim FileName, str As String
-        Dim num1, Num2 As Int16
-        Dim num3 As Byte
+        Dim FileNum As Int16
+        Dim Block As Byte
         str = ""
-        Num2 = 0
-        num3 = 0
-        Dim Count(12) As String
+        Block = 0
 
-        num1 = 0
+        FileNum = 0
         Dim myYesNo As Boolean
 
         Try
             FileName = Application.StartupPath & "\fonts.h"
-            num1 = FreeFile()
-            FileOpen(num1, FileName, OpenMode.Input)
+            FileNum = FreeFile()
+            FileOpen(FileNum, FileName, OpenMode.Input)
             StrWord = ""
             StrWord560 = ""
 
-            While (Not EOF(num1))
+            While (Not EOF(FileNum))
                 My.Application.DoEvents()
-                Input(num1, str)
+                Input(FileNum, str)
                 If (myYesNo = False) Then
 
                     If (InStr(str, "/*") > 0) Then
-                        num3 = (num3 + 1)
-                    ElseIf (num3 > 0) Then
+                        Block = (Block + 1)
+                    ElseIf (Block > 0) Then
                         If (InStr(str, "*/") > 0) Then
 
-                            If (num3 > 1) Then
-                                num3 = 0
+                            If (Block > 1) Then
+                                Block = 0
                                 myYesNo = True
                                 Exit While
 
                             End If
-                        ElseIf (num3 = 1) Then
+                        ElseIf (Block = 1) Then
 
                             StrWord = StrWord & Trim$(str)
-                        ElseIf (num3 = 2) Then
+                        ElseIf (Block = 2) Then
                             StrWord560 = StrWord560 & Trim$(str)
                         End If
 
@@ -809,10 +805,10 @@ L1:
                 End If
 
             End While
-            FileClose(num1)
+            FileClose(FileNum)
         Catch ex As Exception
             MsgBox(Info(info_Text.字库不正确_请与厂家联系), MsgBoxStyle.Critical)
-            FileClose(num1)
+            FileClose(FileNum)
         End Try
     End Sub
 
@@ -948,10 +944,9 @@ L1:
     End Sub
 
     Function Get_Str_Name(ByVal str_Num As Integer, Optional ByVal Config_flag As Byte = 0, Optional ByVal StrWord_flag As Boolean = True) As String
-        Dim num1 As Byte = 0
-        Dim num2 As UInt16 = 0
-        Dim num3 As UInt16 = 0
-        Dim len1 As UInt16 = 0
+        Dim Value As UInt16 = 0
+        Dim WordIndex As UInt16 = 0
+        Dim ByteIndex As UInt16 = 0
 
         Dim str As String = ""
         Dim Words As String = IIf(StrWord_flag, StrWord, StrWord560)
@@ -959,25 +954,25 @@ L1:
         ' The inverse of Set_Str_Name: ten words of the array named by Config_flag, low byte
         ' first. A byte below &HFA is that character; &HFA or more and the next byte give a
         ' position in the font; a zero byte ends the text.
-        For num3 = 0 To 9
+        For WordIndex = 0 To 9
             If Config_flag = 0 Then
-                num2 = InitConfig(str_Num + num3)
+                Value = InitConfig(str_Num + WordIndex)
             ElseIf Config_flag = 1 Then
-                num2 = ModConfig(str_Num + num3)
+                Value = ModConfig(str_Num + WordIndex)
             Else
-                num2 = IndataConfig(str_Num + num3)
+                Value = IndataConfig(str_Num + WordIndex)
             End If
-            Bytes.Add(num2 And &HFF)
-            Bytes.Add(num2 >> 8)
+            Bytes.Add(Value And &HFF)
+            Bytes.Add(Value >> 8)
         Next
-        For len1 = 0 To Bytes.Count - 1
-            If Bytes(len1) = 0 Then Exit For
-            If Bytes(len1) >= &HFA And len1 < Bytes.Count - 1 Then
-                num2 = ((Bytes(len1) - &HFA) << 8) + Bytes(len1 + 1)
-                If num2 < Len(Words) Then str = str & Mid(Words, num2 + 1, 1)
-                len1 = len1 + 1
+        For ByteIndex = 0 To Bytes.Count - 1
+            If Bytes(ByteIndex) = 0 Then Exit For
+            If Bytes(ByteIndex) >= &HFA And ByteIndex < Bytes.Count - 1 Then
+                Value = ((Bytes(ByteIndex) - &HFA) << 8) + Bytes(ByteIndex + 1)
+                If Value < Len(Words) Then str = str & Mid(Words, Value + 1, 1)
+                ByteIndex = ByteIndex + 1
             Else
-                str = str & ChrW(Bytes(len1))
+                str = str & ChrW(Bytes(ByteIndex))
             End If
         Next
         Return Trim(str)
@@ -988,11 +983,11 @@ L1:
         Dim num As UInt16
 
         Dim str1 As String = ""
-        Dim num3 As UInt16
+        Dim WordIndex As UInt16
         Dim Lo_Bit As UInt16 = &H1FF
         Dim Hi_Bit As UInt16 = &H1FF
-        Dim num6 As UInt16 = &H1FF
-        num3 = 0
+        Dim NextByte As UInt16 = &H1FF
+        WordIndex = 0
 
         ' Packs the text into 10 words of the array chosen by Indata_fig: 0 is InitConfig, 1 is
         ' ModConfig, anything else IndataConfig. Each word holds two bytes, low byte first. ASCII
@@ -1010,45 +1005,45 @@ L1:
                     Hi_Bit = InStr(StrWord, str1, CompareMethod.Text)
                     If (Hi_Bit = 0) Then
                         Hi_Bit = 32
-                        num6 = &H1FF
+                        NextByte = &H1FF
                     Else
                         Hi_Bit = Hi_Bit - 1
-                        num6 = (Hi_Bit And &HFF)
+                        NextByte = (Hi_Bit And &HFF)
                         Hi_Bit = ((Hi_Bit >> 8) + &HFA)
                     End If
                 Else
 
                     Hi_Bit = Asc(str1)
-                    num6 = &H1FF
+                    NextByte = &H1FF
                 End If
                 ' &H1FF marks an empty byte slot. A word is written only once both its bytes are
                 ' filled, and a leftover second byte carries into the next word.
                 If Lo_Bit = &H1FF Then
                     Lo_Bit = Hi_Bit
-                    Hi_Bit = num6
-                    num6 = &H1FF
+                    Hi_Bit = NextByte
+                    NextByte = &H1FF
                 End If
                 If Hi_Bit <> &H1FF Then
                     ' In the tenth word a high byte of &HFA or more becomes a space, so the last
                     ' word never ends in a lead byte whose partner would be cut.
-                    If (num3 = 9 AndAlso Hi_Bit >= &HFA) Then Hi_Bit = 32
+                    If (WordIndex = 9 AndAlso Hi_Bit >= &HFA) Then Hi_Bit = 32
 
                     If (Indata_fig = 0) Then
-                        InitConfig((str_Num + num3)) = CType(((Hi_Bit << 8) + Lo_Bit), UInt16)
+                        InitConfig(str_Num + WordIndex) = (Hi_Bit << 8) + Lo_Bit
                     ElseIf Indata_fig = 1 Then
-                        ModConfig((str_Num + num3)) = CType(((Hi_Bit << 8) + Lo_Bit), UInt16)
+                        ModConfig(str_Num + WordIndex) = (Hi_Bit << 8) + Lo_Bit
                     Else
-                        IndataConfig((str_Num + num3)) = CType(((Hi_Bit << 8) + Lo_Bit), UInt16)
+                        IndataConfig(str_Num + WordIndex) = (Hi_Bit << 8) + Lo_Bit
 
                     End If
 
-                    If (num3 >= 9) Then Exit Sub
-                    Lo_Bit = num6
-                    Hi_Bit = CType(&H1FF, UInt16)
+                    If (WordIndex >= 9) Then Exit Sub
+                    Lo_Bit = NextByte
+                    Hi_Bit = &H1FF
 
-                    num6 = &H1FF
+                    NextByte = &H1FF
 
-                    num3 = (num3 + 1)
+                    WordIndex = (WordIndex + 1)
                     '-----------------------'
                 End If
 
@@ -1058,15 +1053,15 @@ L1:
             If Lo_Bit = &H1FF Then Lo_Bit = 32
             Hi_Bit = 32
 
-            num6 = 32
+            NextByte = 32
 
-            For num3 = num3 To 10 - 1
+            For WordIndex = WordIndex To 10 - 1
                 If (Indata_fig = 0) Then
-                    InitConfig((CInt(str_Num) + num3)) = CType(((Hi_Bit << 8) + Lo_Bit), UInt16)
+                    InitConfig(str_Num + WordIndex) = (Hi_Bit << 8) + Lo_Bit
                 ElseIf Indata_fig = 1 Then
-                    ModConfig((CInt(str_Num) + num3)) = CType(((Hi_Bit << 8) + Lo_Bit), UInt16)
+                    ModConfig(str_Num + WordIndex) = (Hi_Bit << 8) + Lo_Bit
                 Else
-                    IndataConfig((CInt(str_Num) + num3)) = CType(((Hi_Bit << 8) + Lo_Bit), UInt16)
+                    IndataConfig(str_Num + WordIndex) = (Hi_Bit << 8) + Lo_Bit
 
                 End If
                 Lo_Bit = 32
@@ -1136,7 +1131,7 @@ L1:
                     str = "####°C,####°F"
 
                 Else
-                    str = CType(Cint16(Data_Num), Integer) & "°C," & Format((32 + (Cint16(Data_Num) * 1.8)), "0") & "°F"
+                    str = Cint16(Data_Num) & "°C," & Format((32 + (Cint16(Data_Num) * 1.8)), "0") & "°F"
 
                 End If
             ' Pressure is in kPa, with bar = kPa / 100 and psi = kPa × 0.145, so 250 gives 2.50
@@ -1150,7 +1145,7 @@ L1:
                 ElseIf (Data_Num = &H7FFE) Then
                     str = "####kPa,####bar,####psi"
                 Else
-                    str = CType(Data_Num, UInt32) & "kPa," & Format((Data_Num / 100), "0.00") & "bar," & Format((Data_Num * 0.145), "0.00") & "psi"
+                    str = Data_Num & "kPa," & Format((Data_Num / 100), "0.00") & "bar," & Format((Data_Num * 0.145), "0.00") & "psi"
 
 
                 End If
@@ -1163,7 +1158,7 @@ L1:
                     str = "####%"
 
                 Else
-                    str = CType(Data_Num, UInt32) & "%"
+                    str = Data_Num & "%"
 
                 End If
             ' Types 5–8 mark &H7FFF with "+ + +" and &HFFFF with "x x x". Type 6 has one decimal,
@@ -1176,7 +1171,7 @@ L1:
                     str = "x x x"
 
                 Else
-                    str = CType(Data_Num, UInt32)
+                    str = Data_Num
 
                 End If
 
@@ -1414,7 +1409,6 @@ L1:
             ' Words are read little-endian, so "AB" gives &H4241. flag 0 writes InitConfig,
             ' anything else IndataConfig.
             tempInt = BitConverter.ToUInt16(data1.ToArray, i * 2)
-            If (tempInt = 0) Then tempInt = 0
 
             If flag = 0 Then
                 InitConfig(startAddr + i) = tempInt

@@ -724,15 +724,15 @@ Module HMC6000MainF
 
 #Region "读故障报警记录"
     '将事件记录名改为汉字
-    Public Function EventLogName(ByVal num As Byte, ByVal Num1 As Byte) As String
+    Public Function EventLogName(ByVal LogType As Byte, ByVal Code As Byte) As String
         Dim str As String = ""
-        Select Case num
+        Select Case LogType
             Case 2
                 ' InitValue(1) selects the language: 0 gives Chinese text and 1 gives English.
                 ' Any other value leaves the string empty, which ends the log read at this
                 ' record.
                 If CDbl(InitValue(1)) = 0.0 Then
-                    Select Case Num1
+                    Select Case Code
                         Case &H0
                             str = "机旁起动"
                         Case &H1
@@ -755,7 +755,7 @@ Module HMC6000MainF
                             str = "***"
                     End Select
                 ElseIf CDbl(InitValue(1)) = 1.0 Then
-                    Select Case Num1
+                    Select Case Code
                         Case &H0
                             str = "Local Start"
                         Case &H1
@@ -786,7 +786,7 @@ Module HMC6000MainF
         End Select
     End Function
     Public Function ReadAlarmlog() As Boolean
-        Dim AlarmLogNum As Byte, alarmlognum2 As Byte, StrBuf As String, i2 As Byte, i As Byte, num As Byte, num1 As Byte
+        Dim AlarmLogNum As Byte, AlarmLogSplit As Byte, StrBuf As String, i2 As Byte, i As Byte, LogType As Byte
         Dim NumSum As Byte
         ReadAlarmlog = False
         ' Word 0 is the number of stored records. Word 1 is used as the split point when the
@@ -797,7 +797,7 @@ Module HMC6000MainF
         FrmMain.ToolStripProgressBar1.Value = 2
         FrmMain.ToolStripProgressBar1.Visible = True
         AlarmLogNum = InData(0)
-        alarmlognum2 = InData(1)
+        AlarmLogSplit = InData(1)
 
         ' An empty log leaves a 1x1 array and returns True without refreshing the event
         ' display.
@@ -823,20 +823,20 @@ Module HMC6000MainF
                 FrmMain.ToolStripProgressBar1.Value = NumSum
                 ' The high byte of word 0 is the record type and the low byte is the code
                 ' passed to the name lookup.
-                num = InData(0) >> 8
-                Select Case num
+                LogType = InData(0) >> 8
+                Select Case LogType
                     Case 1
                         EventLog(i2, 0) = Info(ParaSet.info_Text.停机报警)
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                     Case 2
                         EventLog(i2, 0) = Info(ParaSet.info_Text.起停机事件)
-                        StrBuf = EventLogName(num, InData(0) And &HFF)
+                        StrBuf = EventLogName(LogType, InData(0) And &HFF)
                     Case 4
                         EventLog(i2, 0) = Info(ParaSet.info_Text.警告报警事件)
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                     Case Else
-                        EventLog(i2, 0) = CStr(num)
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        EventLog(i2, 0) = CStr(LogType)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                 End Select
                 ' An empty name ends the read early. Rows not yet filled stay empty, but the
                 ' function still reports success.
@@ -849,15 +849,15 @@ Module HMC6000MainF
                 ' day/hour, minute/second. The year is prefixed with "20".
                 EventLog(i2, 3) = "20" + Format(InData(1) >> 8, "00") + "-" + Format(InData(1) And &HFF, "00") + "-" + Format(InData(2) >> 8, "00")
                 EventLog(i2, 4) = Format(InData(2) And &HFF, "00") + ":" + Format(InData(3) >> 8, "00") + ":" + Format(InData(3) And &HFF, "00")
-                If num = 1 Then
+                If LogType = 1 Then
                     EventLog(i2, 2) = AlarmLogData(InData(0), InData(4))
                     EventLog(i2, 5) = "---"
                     EventLog(i2, 6) = "---"
-                ElseIf num = 2 Then
+                ElseIf LogType = 2 Then
                     EventLog(i2, 2) = "---"
                     EventLog(i2, 5) = "---"
                     EventLog(i2, 6) = "---"
-                ElseIf num = 4 And InStr(StrBuf, "ECU") Then
+                ElseIf LogType = 4 And InStr(StrBuf, "ECU") Then
                     EventLog(i2, 2) = "---"
                     ' Words 5 and 6 each have their bytes swapped and are then joined high
                     ' word first, e.g. &H3412 and &H7856 give &H12345678.
@@ -871,27 +871,27 @@ Module HMC6000MainF
 
                 i2 = i2 + 1
             Next
-        ElseIf alarmlognum2 = 0 Then
+        ElseIf AlarmLogSplit = 0 Then
             For i = 1 To AlarmLogNum
                 If ReadWriteData(ModAddr, 3, AlarmLogAddr + 8 * (AlarmLogNum - i + 1) - 6, 8, 0) = False Then
                     Exit Function
                 End If
                 NumSum = i * 100 \ AlarmLogNum
                 FrmMain.ToolStripProgressBar1.Value = NumSum
-                num = InData(0) >> 8
-                Select Case num
+                LogType = InData(0) >> 8
+                Select Case LogType
                     Case 1
                         EventLog(i2, 0) = Info(ParaSet.info_Text.停机报警)
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                     Case 2
                         EventLog(i2, 0) = Info(ParaSet.info_Text.起停机事件)
-                        StrBuf = EventLogName(num, InData(0) And &HFF)
+                        StrBuf = EventLogName(LogType, InData(0) And &HFF)
                     Case 4
                         EventLog(i2, 0) = Info(ParaSet.info_Text.警告报警事件)
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                     Case Else
                         EventLog(i2, 0) = " "
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                 End Select
                 If Len(StrBuf) = 0 Then
                     Exit For
@@ -900,15 +900,15 @@ Module HMC6000MainF
                 End If
                 EventLog(i2, 3) = "20" + Format(InData(1) >> 8, "00") + "-" + Format(InData(1) And &HFF, "00") + "-" + Format(InData(2) >> 8, "00")
                 EventLog(i2, 4) = Format(InData(2) And &HFF, "00") + ":" + Format(InData(3) >> 8, "00") + ":" + Format(InData(3) And &HFF, "00")
-                If num = 1 Then
+                If LogType = 1 Then
                     EventLog(i2, 2) = AlarmLogData(InData(0), InData(4))
                     EventLog(i2, 5) = "---"
                     EventLog(i2, 6) = "---"
-                ElseIf num = 2 Then
+                ElseIf LogType = 2 Then
                     EventLog(i2, 2) = "---"
                     EventLog(i2, 5) = "---"
                     EventLog(i2, 6) = "---"
-                ElseIf num = 4 And InStr(StrBuf, "ECU") Then
+                ElseIf LogType = 4 And InStr(StrBuf, "ECU") Then
                     EventLog(i2, 2) = "---"
                     EventLog(i2, 5) = CStr(((InData(5) Mod 256) * 256 + (InData(5) >> 8)) * 65536 + (InData(6) Mod 256) * 256 + (InData(6) >> 8))
                     EventLog(i2, 6) = CStr(CUInt(InData(7)))
@@ -924,26 +924,26 @@ Module HMC6000MainF
             ' A wrapped log is read from the split point down to record 1, then from the last
             ' record down to split + 1. For example, 200 records with split 5 read 5, 4, 3, 2,
             ' 1, then 200 down to 6.
-            For i = 1 To alarmlognum2
-                If ReadWriteData(ModAddr, 3, AlarmLogAddr + 8 * (alarmlognum2 - i + 1) - 6, 8, 0) = False Then
+            For i = 1 To AlarmLogSplit
+                If ReadWriteData(ModAddr, 3, AlarmLogAddr + 8 * (AlarmLogSplit - i + 1) - 6, 8, 0) = False Then
                     Exit Function
                 End If
                 NumSum = i * 100 \ AlarmLogNum
                 FrmMain.ToolStripProgressBar1.Value = NumSum
-                num = InData(0) >> 8
-                Select Case num
+                LogType = InData(0) >> 8
+                Select Case LogType
                     Case 1
                         EventLog(i2, 0) = Info(ParaSet.info_Text.停机报警)
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                     Case 2
                         EventLog(i2, 0) = Info(ParaSet.info_Text.起停机事件)
-                        StrBuf = EventLogName(num, InData(0) And &HFF)
+                        StrBuf = EventLogName(LogType, InData(0) And &HFF)
                     Case 4
                         EventLog(i2, 0) = Info(ParaSet.info_Text.警告报警事件)
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                     Case Else
                         EventLog(i2, 0) = " "
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                 End Select
                 If Len(StrBuf) = 0 Then
                     Exit For
@@ -952,15 +952,15 @@ Module HMC6000MainF
                 End If
                 EventLog(i2, 3) = "20" + Format(InData(1) >> 8, "00") + "-" + Format(InData(1) And &HFF, "00") + "-" + Format(InData(2) >> 8, "00")
                 EventLog(i2, 4) = Format(InData(2) And &HFF, "00") + ":" + Format(InData(3) >> 8, "00") + ":" + Format(InData(3) And &HFF, "00")
-                If num = 1 Then
+                If LogType = 1 Then
                     EventLog(i2, 2) = AlarmLogData(InData(0), InData(4))
                     EventLog(i2, 5) = "---"
                     EventLog(i2, 6) = "---"
-                ElseIf num = 2 Then
+                ElseIf LogType = 2 Then
                     EventLog(i2, 2) = "---"
                     EventLog(i2, 5) = "---"
                     EventLog(i2, 6) = "---"
-                ElseIf num = 4 And InStr(StrBuf, "ECU") Then
+                ElseIf LogType = 4 And InStr(StrBuf, "ECU") Then
                     EventLog(i2, 2) = "---"
                     EventLog(i2, 5) = CStr(((InData(5) Mod 256) * 256 + (InData(5) >> 8)) * 65536 + (InData(6) Mod 256) * 256 + (InData(6) >> 8))
                     EventLog(i2, 6) = CStr(CUInt(InData(7)))
@@ -972,29 +972,28 @@ Module HMC6000MainF
 
                 i2 = i2 + 1
             Next
-            num1 = alarmlognum2 + 1
-            For i = num1 To AlarmLogNum
+            For i = AlarmLogSplit + 1 To AlarmLogNum
                 ' For i = split + 1 this gives k = AlarmLogNum, and for i = AlarmLogNum it
                 ' gives k = split + 1.
-                If ReadWriteData(ModAddr, 3, AlarmLogAddr + 8 * (AlarmLogNum - i + alarmlognum2 + 1) - 6, 8, 0) = False Then
+                If ReadWriteData(ModAddr, 3, AlarmLogAddr + 8 * (AlarmLogNum - i + AlarmLogSplit + 1) - 6, 8, 0) = False Then
                     Exit Function
                 End If
                 NumSum = i * 100 \ AlarmLogNum
                 FrmMain.ToolStripProgressBar1.Value = NumSum
-                num = InData(0) >> 8
-                Select Case num
+                LogType = InData(0) >> 8
+                Select Case LogType
                     Case 1
                         EventLog(i2, 0) = Info(ParaSet.info_Text.停机报警)
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                     Case 2
                         EventLog(i2, 0) = Info(ParaSet.info_Text.起停机事件)
-                        StrBuf = EventLogName(num, InData(0) And &HFF)
+                        StrBuf = EventLogName(LogType, InData(0) And &HFF)
                     Case 4
                         EventLog(i2, 0) = Info(ParaSet.info_Text.警告报警事件)
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                     Case Else
                         EventLog(i2, 0) = " "
-                        StrBuf = AlarmLogName(num, InData(0) And &HFF)
+                        StrBuf = AlarmLogName(LogType, InData(0) And &HFF)
                 End Select
                 If Len(StrBuf) = 0 Then
                     Exit For
@@ -1003,15 +1002,15 @@ Module HMC6000MainF
                 End If
                 EventLog(i2, 3) = "20" + Format(InData(1) >> 8, "00") + "-" + Format(InData(1) And &HFF, "00") + "-" + Format(InData(2) >> 8, "00")
                 EventLog(i2, 4) = Format(InData(2) And &HFF, "00") + ":" + Format(InData(3) >> 8, "00") + ":" + Format(InData(3) And &HFF, "00")
-                If num = 1 Then
+                If LogType = 1 Then
                     EventLog(i2, 2) = AlarmLogData(InData(0), InData(4))
                     EventLog(i2, 5) = "---"
                     EventLog(i2, 6) = "---"
-                ElseIf num = 2 Then
+                ElseIf LogType = 2 Then
                     EventLog(i2, 2) = "---"
                     EventLog(i2, 5) = "---"
                     EventLog(i2, 6) = "---"
-                ElseIf num = 4 And InStr(StrBuf, "ECU") Then
+                ElseIf LogType = 4 And InStr(StrBuf, "ECU") Then
                     EventLog(i2, 2) = "---"
                     EventLog(i2, 5) = CStr(((InData(5) Mod 256) * 256 + (InData(5) >> 8)) * 65536 + (InData(6) Mod 256) * 256 + (InData(6) >> 8))
                     EventLog(i2, 6) = CStr(CUInt(InData(7)))
