@@ -458,9 +458,8 @@ L1:
         For num = 0 To 7
             If ((CRCL And 1) = 1) Then
                 Call ShiftR(CRCH, CRCL)
-                ' 160 is &HA0, the high byte of &HA001; the low byte 1 is applied on the next
-                ' line.
-                CRCH = (CRCH Xor 160)
+                ' &HA0 is the high byte of &HA001; the low byte 1 is applied on the next line.
+                CRCH = (CRCH Xor &HA0)
                 CRCL = (CRCL Xor 1)
             Else
                 Call ShiftR(CRCH, CRCL)
@@ -1288,8 +1287,7 @@ L1:
             End If
             ' Asc throws on an empty string, so an empty custom name reaches the Catch and also
             ' shows the default sensor name.
-            If Asc(str_tmp) <> 0 And Dis_str = True Then
-            Else
+            If Asc(str_tmp) = 0 Or Not Dis_str Then
                 If CDbl(InitValue(1)) = 0 Then
                     str_tmp = "传感器" & Config_Sensor_Num
                 Else

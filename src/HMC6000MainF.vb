@@ -156,8 +156,7 @@ Module HMC6000MainF
     Public Function ReadConfig() As Boolean
         ReadConfig = False
         ' While the port is held, the function returns False without touching ModConfig.
-        If Com_Hold Then
-        Else
+        If Not Com_Hold Then
             ReadWriteFlag = 1
             If ReadModConfig() = False Then
                 MsgBox(Info(ParaSet.info_Text.读取数据失败), MsgBoxStyle.Critical)
@@ -187,7 +186,7 @@ Module HMC6000MainF
         Config_string_addr(12) = &H0
     End Sub
     Public Function WriteConfig() As Boolean
-        Dim i As Integer, Addr As UInt16 = &H0, ContinueCon As Boolean = False, JiZhu As Boolean = False
+        Dim i As Integer, Addr As UInt16 = &H0, ContinueCon As Boolean = False, AllWritten As Boolean = False
         WriteConfig = False
         If Com_Hold Then Exit Function
         Config_string_addr_init()
@@ -275,7 +274,7 @@ Module HMC6000MainF
                     ContinueCon = False
                 End If
             ElseIf CancelFlag = 0 Then
-                JiZhu = False
+                AllWritten = False
                 FrmMain.ToolStripProgressBar1.Visible = False
                 FrmMain.Button1.Visible = False
                 Exit Function
@@ -287,8 +286,8 @@ Module HMC6000MainF
             ' function return False.
             FrmMain.ToolStripProgressBar1.Value = 30 + (i * 70 \ 892)
         Next
-        If FrmMain.ToolStripProgressBar1.Value = 100 Then JiZhu = True
-        WriteConfig = JiZhu
+        If FrmMain.ToolStripProgressBar1.Value = 100 Then AllWritten = True
+        WriteConfig = AllWritten
     End Function
 #End Region
 
@@ -310,8 +309,7 @@ Module HMC6000MainF
                 ComCmd.RemoteControl = 0
 
                 If Not Com_Err Then
-                    If OpenCom() Then
-                    Else
+                    If Not OpenCom() Then
                         WorkNum = 0
                     End If
                 Else
