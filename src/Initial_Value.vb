@@ -321,9 +321,6 @@ Module Initial_Value
             GetActionName(i * 1 + 7) = IIf(stringFromConfig(863, 10, 1) = "", "Input 8", stringFromConfig(863, 10, 1))
             i = i + 16 '保留
 
-            For I1 As Integer = 0 To 15
-            Next
-
             ' These four steps move i from 144 to 208. Slots 144 to 207 get no English name.
             i = i + 16 '保留
             i = i + 16 '保留
